@@ -135,7 +135,7 @@ Public Class frmmain
                 newstr = newstr.Replace("&", "%26")
                 newstr = newstr.Replace("?", "%3F")
                 newstr = newstr.Replace("/", "%2F")
-                arr = YahooSearch("site:" + str2)
+                arr = YahooSearch("site:" + newstr)
             End If
             For i As Integer = 0 To arr.Count - 1
                 arr(i) = arr(i).ToString().Replace("amp;", "")
@@ -215,6 +215,7 @@ Public Class frmmain
 
                     varDir = "http://" & Resp2.ResponseUri.Host.ToString()
                     varFinalSiteURL = "http://" & Resp2.ResponseUri.Host.ToString() & "/"
+                    Resp2.Close()
 
                 Else
                     Dim Request2 As Net.WebRequest = System.Net.WebRequest.Create(sURL)
@@ -226,6 +227,7 @@ Public Class frmmain
 
                     varDir = "http://" & Resp2.ResponseUri.Host.ToString()
                     varFinalSiteURL = "http://" & Resp2.ResponseUri.Host.ToString() & "/"
+                    Resp2.Close()
                 End If
                 donresp = True
             Catch
@@ -273,7 +275,7 @@ Public Class frmmain
             If linktouse.IndexOf("google") = -1 And linktouse.IndexOf("youtube") = -1 And linktouse.IndexOf("http") <> -1 Then
                 Dim az As Integer = linktouse.IndexOf("&amp;")
                 If az <> -1 Then
-                    linktouse = Microsoft.VisualBasic.Left(linktouse, az - 1)
+                    linktouse = Microsoft.VisualBasic.Left(linktouse, az)
                 End If
                 results.Add(linktouse)
             End If
@@ -365,6 +367,7 @@ Public Class frmmain
                     varSourceCode = Reader2.ReadToEnd()
                     varDir = "http://" & Resp2.ResponseUri.Host.ToString()
                     varFinalSiteURL = "http://" & Resp2.ResponseUri.Host.ToString() & "/"
+                    Resp2.Close()
                 Else
                     Dim Request2 As Net.WebRequest = System.Net.WebRequest.Create(sURL)
                     Dim Resp2 As System.Net.WebResponse = Request2.GetResponse()
@@ -373,6 +376,7 @@ Public Class frmmain
                     varSourceCode = Reader2.ReadToEnd()
                     varDir = "http://" & Resp2.ResponseUri.Host.ToString()
                     varFinalSiteURL = "http://" & Resp2.ResponseUri.Host.ToString() & "/"
+                    Resp2.Close()
                 End If
                 donresp = True
             Catch
