@@ -35,19 +35,10 @@ Public Class SearchStandIn
         acceptor.Start()
     End Sub
 
-    Public Sub [Stop]()
-        listener.Stop()
-    End Sub
-
     Private Sub AcceptLoop()
-        Try
-            Do
-                Dim client As Net.Sockets.TcpClient = listener.AcceptTcpClient()
-                Threading.ThreadPool.QueueUserWorkItem(AddressOf Answer, client)
-            Loop
-        Catch ex As Net.Sockets.SocketException
-            ' The listener was stopped.
-        End Try
+        Do
+            Threading.ThreadPool.QueueUserWorkItem(AddressOf Answer, listener.AcceptTcpClient())
+        Loop
     End Sub
 
     Private Sub Answer(ByVal state As Object)
