@@ -439,6 +439,13 @@ Public Class frmmain
         ' One button toggles the run. When idle it starts a check, and otherwise it only requests
         ' a stop.
         If ExitThread = True Then
+            ' A stopped worker ends only after its current search. Wait for it, handling its Invoke
+            ' calls, so it neither goes on with the new run's flag nor holds the temp file.
+            Me.btncheck.Enabled = False
+            While trd IsNot Nothing AndAlso Not trd.Join(50)
+                My.Application.DoEvents()
+            End While
+            Me.btncheck.Enabled = True
             ExitThread = False
 
             Me.btncheck.Text = "Stop Check"
@@ -484,6 +491,8 @@ Public Class frmmain
                 ' see.
                 Timer1.Start()
             Catch ex As Exception
+                ExitThread = True
+                Me.btncheck.Text = "Check"
                 MsgBox("There was a problem starting the Index Checker")
             End Try
         Else

@@ -104,7 +104,7 @@ Public Class IndexCheckerTests
     End Sub
 
     <Fact>
-    Public Sub StopEndsTheRunAfterTheCurrentSearch()
+    Public Sub StopEndsTheRunAfterTheCurrentSearchAndCheckStartsAgain()
         ' Nothing listens on this port, so each search retries until the run is stopped.
         Dim closed As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
         closed.Start()
@@ -121,10 +121,14 @@ Public Class IndexCheckerTests
                 Pumped(Function() False, 1)
                 main.btncheck.PerformClick()
                 Assert.Equal("Check", main.btncheck.Text)
-                Assert.True(Pumped(Function() Lines(main.txtnotindexed).Length > 0, 30))
-                Pumped(Function() False, 1)
+                ' Check again at once: the new run starts when the stopped one has ended its search.
+                main.btncheck.PerformClick()
                 Assert.Equal({"http://www.example.com/"}, Lines(main.txtnotindexed))
                 Assert.Empty(Lines(main.txtindexed))
+                main.proxyport(0) = standIn.Port.ToString()
+                Assert.True(Pumped(Function() main.btncheck.Text = "Check", 30))
+                Assert.Equal({"http://www.example.com/", "http://www.example.com/about.html"}, Lines(main.txtindexed))
+                Assert.Equal({"http://www.example.com/", "http://www.nowhere.example/"}, Lines(main.txtnotindexed))
             End Sub)
     End Sub
 
