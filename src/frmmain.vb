@@ -242,26 +242,26 @@ Public Class frmmain
         Dim endLoop As Boolean = False
         Do
             Dim posuri As Integer = varSourceCode.IndexOf("a href=") + 8
-            Dim inchabaza As String = varSourceCode.Substring(posuri, varSourceCode.Length - posuri)
-            varSourceCode = inchabaza
-            Dim l As Integer = inchabaza.IndexOf(Chr(34))
-            inchabaza = inchabaza.Substring(0, l)
+            Dim link As String = varSourceCode.Substring(posuri, varSourceCode.Length - posuri)
+            varSourceCode = link
+            Dim l As Integer = link.IndexOf(Chr(34))
+            link = link.Substring(0, l)
             ' Keeps the rest of the page from the closing quote onward, so the next IndexOf finds
             ' the following anchor.
             varSourceCode = varSourceCode.Substring(l, varSourceCode.Length - l)
-            If Microsoft.VisualBasic.Left(inchabaza, 1) = "#" Then
+            If Microsoft.VisualBasic.Left(link, 1) = "#" Then
             Else
-                If Microsoft.VisualBasic.Left(inchabaza, 1) = "/" Then
-                    inchabaza = varDir + inchabaza
-                ElseIf StrComp(Microsoft.VisualBasic.Left(inchabaza, 7), "http://", CompareMethod.Text) = 0 Then
+                If Microsoft.VisualBasic.Left(link, 1) = "/" Then
+                    link = varDir + link
+                ElseIf StrComp(Microsoft.VisualBasic.Left(link, 7), "http://", CompareMethod.Text) = 0 Then
                 Else
-                    If StrComp(Microsoft.VisualBasic.Left(inchabaza, 3), "www", CompareMethod.Text) = 0 Then
-                        inchabaza = "http://" + inchabaza
+                    If StrComp(Microsoft.VisualBasic.Left(link, 3), "www", CompareMethod.Text) = 0 Then
+                        link = "http://" + link
                     Else
-                        inchabaza = varFinalSiteURL + inchabaza
+                        link = varFinalSiteURL + link
                     End If
                 End If
-                linklist.Add(inchabaza)
+                linklist.Add(link)
             End If
             If varSourceCode.IndexOf("a href=") = -1 Then
                 endLoop = True
@@ -313,20 +313,20 @@ Public Class frmmain
         Dim linklist As New ArrayList
         Do
             Dim posuri As Integer = varSourceCode.IndexOf("href=") + 6
-            Dim inchabaza As String = varSourceCode.Substring(posuri, varSourceCode.Length - posuri)
-            varSourceCode = inchabaza
-            Dim l As Integer = inchabaza.IndexOf("""")
-            inchabaza = inchabaza.Substring(0, l)
+            Dim link As String = varSourceCode.Substring(posuri, varSourceCode.Length - posuri)
+            varSourceCode = link
+            Dim l As Integer = link.IndexOf("""")
+            link = link.Substring(0, l)
             varSourceCode = varSourceCode.Substring(l, varSourceCode.Length - l)
-            If Microsoft.VisualBasic.Left(inchabaza, 1) = "#" Then
+            If Microsoft.VisualBasic.Left(link, 1) = "#" Then
             Else
                 ' Only "www" links get a scheme here. Other relative links have no "http" and are
                 ' dropped by the filter below.
-                If StrComp(Microsoft.VisualBasic.Left(inchabaza, 7), "http://", CompareMethod.Text) = 0 Then
-                ElseIf StrComp(Microsoft.VisualBasic.Left(inchabaza, 3), "www", CompareMethod.Text) = 0 Then
-                    inchabaza = "http://" + inchabaza
+                If StrComp(Microsoft.VisualBasic.Left(link, 7), "http://", CompareMethod.Text) = 0 Then
+                ElseIf StrComp(Microsoft.VisualBasic.Left(link, 3), "www", CompareMethod.Text) = 0 Then
+                    link = "http://" + link
                 End If
-                linklist.Add(inchabaza)
+                linklist.Add(link)
             End If
             If varSourceCode.IndexOf("a href=") = -1 Then
                 endloop = True
@@ -334,9 +334,9 @@ Public Class frmmain
         Loop Until endloop = True
 
         For cnt As Integer = 0 To linklist.Count - 1
-            Dim continutdectat = linklist.Item(cnt).ToString
+            Dim linktouse = linklist.Item(cnt).ToString
             ' Keeps only outside links, excluding the engine's image host and its own pages.
-            If continutdectat.IndexOf("yimg.com") = -1 And continutdectat.IndexOf("bing") = -1 And continutdectat.IndexOf("yahoo") = -1 And continutdectat.IndexOf("http") <> -1 Then
+            If linktouse.IndexOf("yimg.com") = -1 And linktouse.IndexOf("bing") = -1 And linktouse.IndexOf("yahoo") = -1 And linktouse.IndexOf("http") <> -1 Then
                 results.Add(linklist.Item(cnt).ToString)
             End If
         Next
@@ -389,24 +389,24 @@ Public Class frmmain
         Dim endLoop As Boolean = False
         Do
             Dim posuri As Integer = varSourceCode.IndexOf("a href=") + 8
-            Dim inchabaza As String = varSourceCode.Substring(posuri, varSourceCode.Length - posuri)
-            varSourceCode = inchabaza
-            Dim l As Integer = inchabaza.IndexOf(Chr(34))
-            inchabaza = inchabaza.Substring(0, l)
+            Dim link As String = varSourceCode.Substring(posuri, varSourceCode.Length - posuri)
+            varSourceCode = link
+            Dim l As Integer = link.IndexOf(Chr(34))
+            link = link.Substring(0, l)
             varSourceCode = varSourceCode.Substring(l, varSourceCode.Length - l)
-            If Microsoft.VisualBasic.Left(inchabaza, 1) = "#" Then
+            If Microsoft.VisualBasic.Left(link, 1) = "#" Then
             Else
-                If Microsoft.VisualBasic.Left(inchabaza, 1) = "/" Then
-                    inchabaza = varDir + inchabaza
-                ElseIf StrComp(Microsoft.VisualBasic.Left(inchabaza, 7), "http://", CompareMethod.Text) = 0 Then
+                If Microsoft.VisualBasic.Left(link, 1) = "/" Then
+                    link = varDir + link
+                ElseIf StrComp(Microsoft.VisualBasic.Left(link, 7), "http://", CompareMethod.Text) = 0 Then
                 Else
-                    If StrComp(Microsoft.VisualBasic.Left(inchabaza, 3), "www", CompareMethod.Text) = 0 Then
-                        inchabaza = "http://" + inchabaza
+                    If StrComp(Microsoft.VisualBasic.Left(link, 3), "www", CompareMethod.Text) = 0 Then
+                        link = "http://" + link
                     Else
-                        inchabaza = varFinalSiteURL + inchabaza
+                        link = varFinalSiteURL + link
                     End If
                 End If
-                linklist.Add(inchabaza)
+                linklist.Add(link)
             End If
             If varSourceCode.IndexOf("a href=") = -1 Then
                 endLoop = True
