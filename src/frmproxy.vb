@@ -5,12 +5,12 @@ Public Class frmproxy
     Dim firstcolon As Integer
     Me.Visible = False
     frmmain.Enabled = True
-    Dim proxyserverdelimitercount As Integer = txtproxy.Lines.Count - 1
-    Dim proxyserverdelimiter As Integer = 0
+    Dim lastlineindex As Integer = txtproxy.Lines.Count - 1
+    Dim lineindex As Integer = 0
 
-    If proxyserverdelimitercount >= 0 Then
-      For proxyserverdelimiter = 0 To proxyserverdelimitercount
-        proxyline = txtproxy.Lines(proxyserverdelimiter).ToString()
+    If lastlineindex >= 0 Then
+      For lineindex = 0 To lastlineindex
+        proxyline = txtproxy.Lines(lineindex).ToString()
         firstcolon = proxyline.IndexOf(":")
         If firstcolon <> -1 Then
           frmmain.proxyserver.Add(proxyline.Substring(0, firstcolon))
@@ -18,7 +18,7 @@ Public Class frmproxy
           ' colons stay in the port.
           frmmain.proxyport.Add(proxyline.Substring(firstcolon + 1, proxyline.Length - firstcolon - 1))
         End If
-      Next proxyserverdelimiter
+      Next lineindex
     End If
   End Sub
 
