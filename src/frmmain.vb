@@ -14,8 +14,6 @@ Public Class frmmain
     Dim trd As System.Threading.Thread
 
     Private Sub CheckGoogle()
-        Dim stopinteratie As Boolean = False
-        Dim cnt As Integer = 0
         Dim AppDir As String = My.Application.Info.DirectoryPath + "\"
 
         ' One normalised address per line, written by btncheck_Click just before this thread
@@ -62,7 +60,6 @@ Public Class frmmain
             If gasit = False Then
                 SetTextNotIndexed(str2)
             End If
-            cnt = cnt + 1
         End While
         sr2.Close()
         sr2 = Nothing
@@ -71,8 +68,6 @@ Public Class frmmain
         ExitThread = True
     End Sub
     Private Sub CheckBing()
-        Dim stopinteratie As Boolean = False
-        Dim cnt As Integer = 0
         Dim AppDir As String = My.Application.Info.DirectoryPath + "\"
 
         Dim ToCheckPath As String = AppDir + "0001.temp"
@@ -105,15 +100,12 @@ Public Class frmmain
             If gasit = False Then
                 SetTextNotIndexed(str2)
             End If
-            cnt = cnt + 1
         End While
         sr2.Close()
         sr2 = Nothing
         ExitThread = True
     End Sub
     Private Sub CheckYahooSiteExplorer()
-        Dim stopinteratie As Boolean = False
-        Dim cnt As Integer = 0
         Dim AppDir As String = My.Application.Info.DirectoryPath + "\"
 
         Dim ToCheckPath As String = AppDir + "0001.temp"
@@ -148,7 +140,6 @@ Public Class frmmain
             If gasit = False Then
                 SetTextNotIndexed(str2)
             End If
-            cnt = cnt + 1
         End While
         sr2.Close()
         sr2 = Nothing
@@ -213,8 +204,8 @@ Public Class frmmain
 
                     varSourceCode = Reader2.ReadToEnd()
 
-                    varDir = "http://" & Resp2.ResponseUri.Host.ToString()
-                    varFinalSiteURL = "http://" & Resp2.ResponseUri.Host.ToString() & "/"
+                    varDir = "http://" & Resp2.ResponseUri.Host
+                    varFinalSiteURL = "http://" & Resp2.ResponseUri.Host & "/"
                     Resp2.Close()
 
                 Else
@@ -225,8 +216,8 @@ Public Class frmmain
 
                     varSourceCode = Reader2.ReadToEnd()
 
-                    varDir = "http://" & Resp2.ResponseUri.Host.ToString()
-                    varFinalSiteURL = "http://" & Resp2.ResponseUri.Host.ToString() & "/"
+                    varDir = "http://" & Resp2.ResponseUri.Host
+                    varFinalSiteURL = "http://" & Resp2.ResponseUri.Host & "/"
                     Resp2.Close()
                 End If
                 donresp = True
@@ -343,8 +334,6 @@ Public Class frmmain
         Return results
     End Function
     Function BingSearch(ByVal whattosearchfor)
-        Dim atat As String = "10"
-        Dim pta As String = "en"
         Dim results As New ArrayList
         Dim sURL As String = "http://www.bing.com/search?q=" + whattosearchfor + "&n=100"
         Dim varSourceCode As String
@@ -365,8 +354,8 @@ Public Class frmmain
                     Dim Stream2 As System.IO.Stream = Resp2.GetResponseStream()
                     Dim Reader2 As System.IO.StreamReader = New System.IO.StreamReader(Stream2)
                     varSourceCode = Reader2.ReadToEnd()
-                    varDir = "http://" & Resp2.ResponseUri.Host.ToString()
-                    varFinalSiteURL = "http://" & Resp2.ResponseUri.Host.ToString() & "/"
+                    varDir = "http://" & Resp2.ResponseUri.Host
+                    varFinalSiteURL = "http://" & Resp2.ResponseUri.Host & "/"
                     Resp2.Close()
                 Else
                     Dim Request2 As Net.WebRequest = System.Net.WebRequest.Create(sURL)
@@ -374,8 +363,8 @@ Public Class frmmain
                     Dim Stream2 As System.IO.Stream = Resp2.GetResponseStream()
                     Dim Reader2 As System.IO.StreamReader = New System.IO.StreamReader(Stream2)
                     varSourceCode = Reader2.ReadToEnd()
-                    varDir = "http://" & Resp2.ResponseUri.Host.ToString()
-                    varFinalSiteURL = "http://" & Resp2.ResponseUri.Host.ToString() & "/"
+                    varDir = "http://" & Resp2.ResponseUri.Host
+                    varFinalSiteURL = "http://" & Resp2.ResponseUri.Host & "/"
                     Resp2.Close()
                 End If
                 donresp = True
@@ -460,7 +449,7 @@ Public Class frmmain
                 End If
                 Dim sw2 As New IO.StreamWriter(ToCheckPath)
                 For i As Integer = 0 To Me.txttocheck.Lines.Length - 1
-                    newurl = Me.txttocheck.Lines(i).ToString
+                    newurl = Me.txttocheck.Lines(i)
                     If Microsoft.VisualBasic.Left(newurl, 7) <> "http://" Then
                         newurl = "http://" & newurl
                     End If

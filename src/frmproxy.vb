@@ -10,7 +10,7 @@ Public Class frmproxy
 
     If lastlineindex >= 0 Then
       For lineindex = 0 To lastlineindex
-        proxyline = txtproxy.Lines(lineindex).ToString()
+        proxyline = txtproxy.Lines(lineindex)
         firstcolon = proxyline.IndexOf(":")
         If firstcolon <> -1 Then
           frmmain.proxyserver.Add(proxyline.Substring(0, firstcolon))
